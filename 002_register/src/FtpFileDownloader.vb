@@ -288,8 +288,10 @@ Public Class FtpFileDownloader
 
     Public Function RunRemoteScript(ByVal url) As String
         Dim Request As HttpWebRequest = WebRequest.Create(url)
-        Dim sr As New StreamReader(Request.GetResponse.GetResponseStream)
-        Return sr.ReadToEnd
+        ' Closing the reader frees the connection; only two stay open to one server at a time.
+        Using sr As New StreamReader(Request.GetResponse.GetResponseStream)
+            Return sr.ReadToEnd
+        End Using
     End Function
 
     Public Function CheckSubscription() As Boolean

@@ -114,6 +114,43 @@ Public Class Form1
     End Sub
 
     ''' <summary>
+    ''' Reads a separated text file from the current directory. The first line gives the column
+    ''' names and every later line one row of strings. In demo mode the table stops after 21 rows.
+    ''' </summary>
+    Private Function BuildDataTable(ByVal fileFullPath As String, ByVal separator As Char) As DataTable
+        Dim dt As New DataTable("MyTable")
+        Dim sFields() As String
+        Dim iRecords As Integer = 0
+        Dim iMaxRecords As Integer = 20
+        Dim sr As New StreamReader(Environment.CurrentDirectory & "\" & fileFullPath, System.Text.Encoding.UTF8)
+        Try
+            sFields = sr.ReadLine.Split(separator)
+            For i As Integer = 0 To sFields.Length - 1
+                dt.Columns.Add(New DataColumn(sFields(i)))
+            Next
+            While sr.Peek <> -1
+                sFields = sr.ReadLine.Split(separator)
+                Dim dr As DataRow = dt.NewRow()
+                For i As Integer = 0 To sFields.Length - 1
+                    dr(i) = sFields(i)
+                Next
+                dt.Rows.Add(dr)
+                iRecords += 1
+                ' The check follows the add, so with iMaxRecords = 20 a demo table holds 21 rows.
+                If Registered = False And iRecords > iMaxRecords Then
+                    Return dt
+                End If
+            End While
+        Catch myErr As Exception
+            MsgBox("Error building datatable: " & myErr.Message)
+            Return New DataTable("Empty")
+        Finally
+            sr.Close()
+        End Try
+        Return dt
+    End Function
+
+    ''' <summary>
     ''' Escapes a value for a DataColumn LIKE expression. *, %, [ and ] are bracketed so they match
     ''' literally, and a quote is doubled so it cannot end the string literal. For example,
     ''' "O'Brien" becomes "O''Brien" and "50%" becomes "50[%]". Pasted text does not raise KeyPress,

@@ -2,8 +2,9 @@ Namespace WindowsApplication1
 Public Class frmNag
 
     Private Sub btnDemo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDemo.Click
-        ' Hiding keeps this form instance alive, so it can be shown again.
-        Me.Hide()
+        ' Closing ends the modal reminder, which enables the main window again; a form shown with
+        ' ShowDialog is not disposed by Close, so the instance stays alive.
+        Me.Close()
 
     End Sub
 

@@ -83,5 +83,20 @@ Module functions
 
     End Function
 
+    ''' <summary>
+    ''' Names the first empty box, whose Tag holds its name, to the user.
+    ''' </summary>
+    ''' <returns>True if every box holds text</returns>
+    Function BoxesFilled(ByVal ParamArray boxes() As TextBox) As Boolean
+        For Each box As TextBox In boxes
+            If box.Text.Trim() = "" Then
+                MessageBox.Show("Please enter your " & box.Tag & ".")
+                box.Focus()
+                Return False
+            End If
+        Next
+        Return True
+    End Function
+
 End Module
 End Namespace
