@@ -48,7 +48,25 @@ Friend Class Dialogs
         Return frm
     End Function
 
+    ''' <summary>
+    ''' Answers Mono's save dialog: types the file name and presses Save, or presses Cancel.
+    ''' </summary>
+    Shared Sub SaveAs(ByVal dialog As Form, ByVal fileName As String)
+        If fileName IsNot Nothing Then
+            ' The file name box is the combo box that does not list the filter.
+            dialog.Controls.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso Not c.Text.Contains("(*.")).Text = fileName
+        End If
+        dialog.Controls.OfType(Of Button)().First(Function(b) b.Text = If(fileName Is Nothing, "Cancel", "Save")).PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' Also disposes the dialogs it answered: Close does not dispose a modal dialog, and Mono's
+    ''' finalizer of an undisposed form fails once its window is gone.
+    ''' </summary>
     Public Sub Dispose() Implements IDisposable.Dispose
         tmr.Dispose()
+        For Each f As Form In Seen
+            f.Dispose()
+        Next
     End Sub
 End Class
