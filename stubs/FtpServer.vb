@@ -4,23 +4,13 @@ Imports System.IO
 Imports System.Net
 Imports System.Net.Sockets
 Imports System.Text
-Imports System.Threading
 
 Module FtpServer
     Private folder As String
 
     Sub Start(ByVal port As Integer, ByVal servedFolder As String)
         folder = Path.GetFullPath(servedFolder)
-        Dim listener As New TcpListener(IPAddress.Loopback, port)
-        listener.Start()
-        Dim t As New Thread(Sub()
-                                Do
-                                    Dim client As TcpClient = listener.AcceptTcpClient()
-                                    Call New Thread(Sub() Serve(client)).Start()
-                                Loop
-                            End Sub)
-        t.IsBackground = True
-        t.Start()
+        Listen(port, AddressOf Serve)
     End Sub
 
     Private Sub Serve(ByVal client As TcpClient)

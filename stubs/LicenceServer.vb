@@ -5,23 +5,13 @@ Imports System.IO
 Imports System.Net
 Imports System.Net.Sockets
 Imports System.Text
-Imports System.Threading
 
 Module LicenceServer
     ' The 11th character is not "1" and the text holds no activation hash.
     Const Refusal As String = "REFUSED: no valid licence or subscription"
 
     Sub Start(ByVal port As Integer)
-        Dim listener As New TcpListener(IPAddress.Loopback, port)
-        listener.Start()
-        Dim t As New Thread(Sub()
-                                Do
-                                    Dim client As TcpClient = listener.AcceptTcpClient()
-                                    Call New Thread(Sub() Answer(client)).Start()
-                                Loop
-                            End Sub)
-        t.IsBackground = True
-        t.Start()
+        Listen(port, AddressOf Answer)
     End Sub
 
     Private Sub Answer(ByVal client As TcpClient)
