@@ -9,7 +9,6 @@ Friend Class Dialogs
 
     Private WithEvents tmr As New Timer With {.Interval = 50}
     Private ReadOnly answer As Action(Of Form)
-    Private ReadOnly answered As New HashSet(Of Form)
     Public ReadOnly Messages As New List(Of String)
     Public ReadOnly Seen As New List(Of Form)
 
@@ -21,7 +20,7 @@ Friend Class Dialogs
 
     Private Sub tmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmr.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If f.Modal AndAlso answered.Add(f) Then
+            If f.Modal AndAlso Not Seen.Contains(f) Then
                 Seen.Add(f)
                 ' Mono's message box draws its text itself; the text is kept in this field.
                 Dim text As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
