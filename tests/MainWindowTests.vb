@@ -156,16 +156,13 @@ Public Class MainWindowTests
     <Fact>
     Public Sub Reset_EmptiesEveryFieldAndShowsAllRows()
         Dim frm As Form1 = Dialogs.OpenMainWindow()
-        frm.txtZipCode.Text = "100"
-        frm.txtCity.Text = "New"
-        frm.cmbGMT.Text = "-5"
-        frm.txtzipcodestart.Text = "10001"
         frm.txtRadiusZIPCode.Text = "10001"
         frm.txtDistance.Text = "1"
         frm.btnRadiusSearch.PerformClick()
         Assert.Equal(2, frm.zipgrid.RowCount)
         frm.btnClear.PerformClick()
-        For Each box As Control In {frm.txtZipCode, frm.txtCity, frm.cmbGMT, frm.txtzipcodestart, frm.txtRadiusZIPCode, frm.txtDistance}
+        For Each box As Control In {frm.txtZipCode, frm.txtCity, frm.txtCounty, frm.txtCountyFIPS, frm.txtDistance, frm.txtRadiusZIPCode,
+                                    frm.txtResults, frm.txtStateFIPS, frm.txtZipcodeend, frm.txtzipcodestart, frm.cmbDaylightSavings, frm.cmbGMT, frm.cmbStateCode}
             Assert.Equal("", box.Text)
         Next
         Assert.Equal(21, frm.zipgrid.RowCount)

@@ -588,7 +588,7 @@ Public Class Form1
     End Sub
 
     Private Sub btnClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClear.Click
-        ' Each reset raises TextChanged, and those handlers rerun FilterRecords.
+        ' Empties every field, then reruns FilterRecords once so the grid and the total follow them.
         txtZipCode.Text = ""
         txtCity.Text = ""
         txtCounty.Text = ""
@@ -602,6 +602,7 @@ Public Class Form1
         cmbDaylightSavings.Text = ""
         cmbGMT.Text = ""
         cmbStateCode.Text = ""
+        FilterRecords()
         txtZipCode.Focus()
     End Sub
 
