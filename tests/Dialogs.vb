@@ -11,6 +11,8 @@ Friend Class Dialogs
     Private ReadOnly answer As Action(Of Form)
     Public ReadOnly Messages As New List(Of String)
     Public ReadOnly Seen As New List(Of Form)
+    ''' <summary>The button message boxes are answered with, such as "Yes"; by default they are closed.</summary>
+    Public MessageButton As String
 
     ''' <param name="answer">Called once for each new dialog; by default the dialog is closed.</param>
     Sub New(Optional ByVal answer As Action(Of Form) = Nothing)
@@ -26,7 +28,8 @@ Friend Class Dialogs
                 Dim text As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                 If text IsNot Nothing Then
                     Messages.Add(CStr(text.GetValue(f)))
-                    f.Close()
+                    Dim press As Button = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = MessageButton)
+                    If press Is Nothing Then f.Close() Else press.PerformClick()
                 Else
                     ' Answered after the tick, so that what the answer opens runs its own loop.
                     f.BeginInvoke(answer, f)

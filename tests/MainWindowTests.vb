@@ -1,3 +1,4 @@
+Imports System.IO
 Imports System.Reflection
 Imports WindowsApplication1
 
@@ -57,6 +58,31 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub Start_WithoutTheDatafile_SaysSoAndTheFieldsStillWork()
+        Dim before As String = Environment.CurrentDirectory
+        Dim frm As New Form1()
+        Try
+            Environment.CurrentDirectory = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
+            Using d As New Dialogs(Sub(f) CType(f, frmNag).btnDemo.PerformClick())
+                frm.Show()
+                Assert.Equal({"Datafile not found."}, d.Messages)
+            End Using
+        Finally
+            Environment.CurrentDirectory = before
+        End Try
+        frm.txtZipCode.Text = "1"
+        frm.btnClear.PerformClick()
+        frm.txtzipcodestart.Text = "10001"
+        frm.txtZipcodeend.Text = "10001"
+        frm.btnCalculate.PerformClick()
+        frm.txtRadiusZIPCode.Text = "10001"
+        frm.txtDistance.Text = "2"
+        frm.btnRadiusSearch.PerformClick()
+        Assert.Equal("0", frm.lblTotalRecords.Text)
+        frm.Close()
+    End Sub
+
+    <Fact>
     Public Sub Lookup_EveryFieldNarrowsThePrefixMatch()
         Dim frm As Form1 = Dialogs.OpenMainWindow(registered:=True)
         frm.txtZipCode.Text = "1"
@@ -103,13 +129,18 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub Distance_BetweenTwoKnownCodes()
-        Dim frm As Form1 = Dialogs.OpenMainWindow()
+        Dim frm As Form1 = Dialogs.OpenMainWindow(registered:=True)
         frm.txtzipcodestart.Text = "10001"
         frm.txtZipcodeend.Text = "90001"
         frm.btnCalculate.PerformClick()
         Assert.Equal("New York, NY", frm.lblCity1.Text)
         Assert.Equal("Los Angeles, CA", frm.lblCity2.Text)
         Assert.InRange(CDbl(frm.txtResults.Text), 2447.0, 2449.0)
+        ' From a code to itself; at Tucson's latitude rounding leaves the cosine just above 1.
+        frm.txtzipcodestart.Text = "85701"
+        frm.txtZipcodeend.Text = "85701"
+        frm.btnCalculate.PerformClick()
+        Assert.Equal("0", frm.txtResults.Text)
         frm.Close()
     End Sub
 
@@ -141,7 +172,7 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub RadiusSearch_UnknownCodeOrEmptyField()
+    Public Sub RadiusSearch_UnknownCodeEmptyFieldOrTextForDistance()
         Dim frm As Form1 = Dialogs.OpenMainWindow()
         frm.txtRadiusZIPCode.Text = "10001"
         frm.btnRadiusSearch.PerformClick()
@@ -150,6 +181,11 @@ Public Class MainWindowTests
         frm.txtDistance.Text = "2"
         frm.btnRadiusSearch.PerformClick()
         Assert.Equal(Color.Yellow, frm.txtRadiusZIPCode.BackColor)
+        frm.txtRadiusZIPCode.Text = "10001"
+        frm.txtDistance.Text = "2 mi"
+        frm.btnRadiusSearch.PerformClick()
+        Assert.Equal(Color.Yellow, frm.txtDistance.BackColor)
+        Assert.Equal(21, frm.zipgrid.RowCount)
         frm.Close()
     End Sub
 
@@ -177,6 +213,20 @@ Public Class MainWindowTests
             frm.CheckForUpdatesToolStripMenuItem.PerformClick()
             Assert.Equal({"Your data subscription has expired or your running in demo mode"}, d.Messages)
         End Using
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub CheckForUpdates_UnreachableServerIsAFailedDownload()
+        Dim frm As Form1 = Dialogs.OpenMainWindow(registered:=True)
+        frm.ValidSubscription = True
+        Using d As New Dialogs() With {.MessageButton = "Yes"}
+            frm.CheckForUpdatesToolStripMenuItem.PerformClick()
+            Assert.Equal({"Do you wish to download the latest datafile?", "Do you want to overwrite the datafile currently on your computer?"}, d.Messages.Take(2))
+            Assert.Equal(3, d.Messages.Count)
+        End Using
+        Assert.Equal("Download of datafile failed", frm.tssStatus.Text)
+        Assert.Equal(41, frm.zipgrid.RowCount)
         frm.Close()
     End Sub
 

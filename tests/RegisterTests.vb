@@ -69,9 +69,14 @@ Public Class RegisterTests
     End Sub
 
     <Fact>
-    Public Sub FileSize_OfAMissingFileLetsTheServersRefusalOut()
+    Public Sub MissingFile_FileSizeLetsTheRefusalOutAndDownloadFileReportsIt()
         Dim ftp As New register.FtpFileDownloader()
-        Assert.Throws(Of WebException)(Function() ftp.FileSize(url.Replace("ZIPGOLD.zip", "MISSING.zip")))
+        Dim missing As String = url.Replace("ZIPGOLD.zip", "MISSING.zip")
+        Assert.Throws(Of WebException)(Function() ftp.FileSize(missing))
+        Dim failed As Exception = Nothing
+        AddHandler ftp.FileDownloadFailed, Sub(ex) failed = ex
+        Assert.False(ftp.DownloadFile(missing, "MISSING.zip"))
+        Assert.IsType(Of WebException)(failed)
     End Sub
 
     <Fact>

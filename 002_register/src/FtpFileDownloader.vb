@@ -109,11 +109,12 @@ Public Class FtpFileDownloader
         Dim fileName As String = System.AppDomain.CurrentDomain.BaseDirectory & localFileName
         Dim buffer(2047) As Byte
         Dim read As Integer
-        Dim size As Integer = CInt(Me.FileSize(fileURL))
+        Dim size As Integer
         Dim copied As Integer
         Dim request As FtpWebRequest
 
         Try
+            size = CInt(Me.FileSize(fileURL))
 
             request = DirectCast(System.Net.WebRequest.Create(fileURL), FtpWebRequest)
             request.Credentials = New NetworkCredential(UserName, Password)
@@ -142,9 +143,10 @@ Public Class FtpFileDownloader
                 response.Close()
             End Using
 
-            ' copy over the old ZIPGOLD.txt file as a ZIPGOLD.bak
+            ' copy over the old ZIPGOLD.txt file as a ZIPGOLD.bak; only a backup made here is restored
 
-            If System.IO.File.Exists("ZIPGOLD.txt") Then
+            Dim backedUp As Boolean = System.IO.File.Exists("ZIPGOLD.txt")
+            If backedUp Then
 
                 System.IO.File.Copy("ZIPGOLD.txt", "ZIPGOLD.bak", True)
 
@@ -157,7 +159,7 @@ Public Class FtpFileDownloader
                 RaiseEvent FileDownloadComplete()
                 Return True
             Else
-                System.IO.File.Copy("ZIPGOLD.bak", "ZIPGOLD.txt", True)
+                If backedUp Then System.IO.File.Copy("ZIPGOLD.bak", "ZIPGOLD.txt", True)
                 RaiseEvent FileDecompressionFailed()
                 Return False
             End If
@@ -184,6 +186,7 @@ Public Class FtpFileDownloader
         Dim response As FtpWebResponse = CType(request.GetResponse(), FtpWebResponse)
 
         Result = response.ContentLength
+        response.Close()
 
         RaiseEvent FileDownloadSizeObtained(Result)
 

@@ -151,27 +151,6 @@ Public Class Form1
     End Function
 
     ''' <summary>
-    ''' Escapes a value for a DataColumn LIKE expression. *, %, [ and ] are bracketed so they match
-    ''' literally, and a quote is doubled so it cannot end the string literal. For example,
-    ''' "O'Brien" becomes "O''Brien" and "50%" becomes "50[%]". Pasted text does not raise KeyPress,
-    ''' so this still runs on input the key filters never saw.
-    ''' </summary>
-    Private Function FilterText(ByVal sValue As String) As String
-        Dim sb As New System.Text.StringBuilder
-        For Each ch As Char In sValue
-            Select Case ch
-                Case "*"c, "%"c, "["c, "]"c
-                    sb.Append("[").Append(ch).Append("]")
-                Case "'"c
-                    sb.Append("''")
-                Case Else
-                    sb.Append(ch)
-            End Select
-        Next
-        Return sb.ToString()
-    End Function
-
-    ''' <summary>
     ''' Joins one clause per non-empty field with AND. The trailing * makes each clause a prefix
     ''' match, so "10" matches 10001 and 10458. When every field is empty the filter is "", which
     ''' shows all rows.
@@ -179,6 +158,8 @@ Public Class Form1
     Private Sub FilterRecords()
         Dim dt As DataTable
         dt = zipgrid.DataSource
+        ' Without a datafile the grid has no table to filter.
+        If dt Is Nothing Then Exit Sub
         Dim strFilter As String = ""
         If txtZipCode.Text.Length > 0 Then
             If strFilter.Length = 0 Then
@@ -305,6 +286,7 @@ Public Class Form1
     Private Sub btnCalculate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCalculate.Click
         Dim dt As DataTable
         dt = zipgrid.DataSource
+        If dt Is Nothing Then Exit Sub
         ' A new DataView starts with no RowFilter, so lookups search every row whatever the grid
         ' is currently filtered to. Find needs Sort set on the searched column and returns -1 when
         ' there is no match.
@@ -350,6 +332,7 @@ Public Class Form1
         Dim iLength As Double
         Dim dt As DataTable
         dt = zipgrid.DataSource
+        If dt Is Nothing Then Exit Sub
         Dim strFilter As String = ""
         Dim myView As New DataView(dt)
         myView.Sort = "ZipCode"
@@ -366,7 +349,11 @@ Public Class Form1
             Exit Sub
         End If
 
-        iDistance = txtDistance.Text
+        If Not Double.TryParse(txtDistance.Text, iDistance) Then
+            txtDistance.BackColor = Color.Yellow
+            Exit Sub
+        End If
+        txtDistance.BackColor = Color.White
         Dim x1 As Double = myView(myIndex).Row("latitude")
         Dim y1 As Double = myView(myIndex).Row("longitude")   'find long of starting point
         ' The box half-height is in degrees of latitude. For a 10-mile radius, 10 / 69.172 ≈
@@ -483,7 +470,14 @@ Public Class Form1
                 ' stay between Minimum and Maximum or the assignment throws.
                 ProgressBar1.Minimum = 0
                 ProgressBar1.Value = 0
-                Dim iFileSize As Integer = ftp.FileSize("ftp://ftp.datavendor.example/ZIPGOLD.zip")
+                Dim iFileSize As Integer
+                ' An unreachable server or a refused login is reported as a failed download.
+                Try
+                    iFileSize = ftp.FileSize("ftp://ftp.datavendor.example/ZIPGOLD.zip")
+                Catch ex As Exception
+                    ftp_FileDownloadFailed(ex)
+                    Return False
+                End Try
                 sSourceFile = "ftp://ftp.datavendor.example/ZIPGOLD.zip"
                 sDestinationFile = "ZIPGOLD.zip"
                 ftp.DownloadFile(sSourceFile, sDestinationFile)

@@ -18,9 +18,10 @@ Module functions
         ' either sign.
         theta = lon1 - lon2
         ' Spherical law of cosines: this is the cosine of the central angle between the two
-        ' points.
+        ' points. Rounding can leave it just above 1 for identical or very close points, where
+        ' Acos has no value, so it is held at 1.
         dist = Math.Sin(deg2rad(lat1)) * Math.Sin(deg2rad(lat2)) + Math.Cos(deg2rad(lat1)) * Math.Cos(deg2rad(lat2)) * Math.Cos(deg2rad(theta))
-        dist = Math.Acos(dist)
+        dist = Math.Acos(Math.Min(dist, 1))
         dist = rad2deg(dist)
         ' Each degree of arc is 60 nautical miles, and 1.1515 turns that into statute miles, so
         ' one degree gives 69.090. Format rounds to three decimals as text, which is converted
@@ -96,6 +97,27 @@ Module functions
             End If
         Next
         Return True
+    End Function
+
+    ''' <summary>
+    ''' Escapes a value for a DataColumn LIKE expression. *, %, [ and ] are bracketed so they match
+    ''' literally, and a quote is doubled so it cannot end the string literal. For example,
+    ''' "O'Brien" becomes "O''Brien" and "50%" becomes "50[%]". Pasted text does not raise KeyPress,
+    ''' so this still runs on input the key filters never saw.
+    ''' </summary>
+    Function FilterText(ByVal sValue As String) As String
+        Dim sb As New System.Text.StringBuilder
+        For Each ch As Char In sValue
+            Select Case ch
+                Case "*"c, "%"c, "["c, "]"c
+                    sb.Append("[").Append(ch).Append("]")
+                Case "'"c
+                    sb.Append("''")
+                Case Else
+                    sb.Append(ch)
+            End Select
+        Next
+        Return sb.ToString()
     End Function
 
 End Module

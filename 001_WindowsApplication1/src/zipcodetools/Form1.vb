@@ -73,7 +73,7 @@ Public Class Form1
         ' ** Set program title
 
         'Check for datafile...
-        If File.Exists("ZIPGOLD.txt") Or File.Exists("ZIPGOLD_DEMO.txt") Then
+        If File.Exists(If(Registered, "ZIPGOLD.txt", "ZIPGOLD_DEMO.txt")) Then
             Dim recTable As DataTable
 
             If Registered = True Then
@@ -158,11 +158,12 @@ Public Class Form1
         Dim iMaxRecords As Integer = 20
         Dim dir As String = String.Format("{0}", Environment.CurrentDirectory)
         ' The path is relative to the current directory, not the program folder. The reader opens
-        ' before the Try, so a failure here reaches the caller instead of the Catch.
-        Dim sr As StreamReader = New StreamReader(dir & "\" & fileFullPath, System.Text.Encoding.UTF8)
+        ' inside the Try, so a missing file is shown and yields an empty table.
+        Dim sr As StreamReader = Nothing
 
 
         Try
+            sr = New StreamReader(dir & "\" & fileFullPath, System.Text.Encoding.UTF8)
             ' An empty file makes ReadLine return Nothing. The resulting exception is caught below
             ' and yields an empty table.
             columnNames = sr.ReadLine.Split(separator)
@@ -202,7 +203,7 @@ Public Class Form1
             Return New DataTable("Empty")
         Finally
             ' This also runs on the early demo Return, so the file is always closed.
-            sr.Close()
+            If sr IsNot Nothing Then sr.Close()
         End Try
 
         Return dbTable
@@ -217,6 +218,8 @@ Public Class Form1
         ' Filter and sort the recordset
 
         Dim dt As DataTable = zipgrid.DataSource
+        ' Without a datafile the grid has no table to filter.
+        If dt Is Nothing Then Exit Sub
 
         Dim filterstring As String = ""
 
@@ -224,64 +227,64 @@ Public Class Form1
         ' Zip code is the first clause, so it never needs a leading And.
         If txtZipCode.Text.Length > 0 Then
             If filterstring.Length = 0 Then
-                filterstring &= "(" & "ZipCode Like '" & txtZipCode.Text & "*'" & ")"
+                filterstring &= "(" & "ZipCode Like '" & FilterText(txtZipCode.Text) & "*'" & ")"
             End If
         End If
 
         If txtCity.Text.Length > 0 Then
             If filterstring.Length = 0 Then
-                filterstring &= "City" & " Like " & "'" & txtCity.Text & "*'"
+                filterstring &= "City" & " Like " & "'" & FilterText(txtCity.Text) & "*'"
             Else
-                filterstring &= " And " & "(City Like " & "'" & txtCity.Text & "*'" & ")"
+                filterstring &= " And " & "(City Like " & "'" & FilterText(txtCity.Text) & "*'" & ")"
             End If
         End If
 
         If txtCounty.Text.Length > 0 Then
             If filterstring.Length = 0 Then
-                filterstring &= "county" & " Like " & "'" & txtCounty.Text & "*'"
+                filterstring &= "county" & " Like " & "'" & FilterText(txtCounty.Text) & "*'"
             Else
-                filterstring &= " And " & "(county Like " & "'" & txtCounty.Text & "*'" & ")"
+                filterstring &= " And " & "(county Like " & "'" & FilterText(txtCounty.Text) & "*'" & ")"
             End If
         End If
 
         If txtCountyFIPS.Text.Length > 0 Then
             If filterstring.Length = 0 Then
-                filterstring &= "countyfips" & " Like " & "'" & txtCountyFIPS.Text & "*'"
+                filterstring &= "countyfips" & " Like " & "'" & FilterText(txtCountyFIPS.Text) & "*'"
             Else
-                filterstring &= " And " & "(countyfips Like " & "'" & txtCountyFIPS.Text & "*'" & ")"
+                filterstring &= " And " & "(countyfips Like " & "'" & FilterText(txtCountyFIPS.Text) & "*'" & ")"
             End If
         End If
 
 
         If cmbStateCode.Text.Length > 0 Then
             If filterstring.Length = 0 Then
-                filterstring &= "stateCode" & " Like " & "'" & cmbStateCode.Text & "*'"
+                filterstring &= "stateCode" & " Like " & "'" & FilterText(cmbStateCode.Text) & "*'"
             Else
-                filterstring &= " And " & "(stateCode Like " & "'" & cmbStateCode.Text & "*'" & ")"
+                filterstring &= " And " & "(stateCode Like " & "'" & FilterText(cmbStateCode.Text) & "*'" & ")"
             End If
         End If
 
         If txtStateFIPS.Text.Length > 0 Then
             If filterstring.Length = 0 Then
-                filterstring &= "stateFIPS" & " Like " & "'" & txtStateFIPS.Text & "*'"
+                filterstring &= "stateFIPS" & " Like " & "'" & FilterText(txtStateFIPS.Text) & "*'"
             Else
-                filterstring &= " And " & "(stateFIPS Like " & "'" & txtStateFIPS.Text & "*'" & ")"
+                filterstring &= " And " & "(stateFIPS Like " & "'" & FilterText(txtStateFIPS.Text) & "*'" & ")"
             End If
         End If
 
         If cmbGMT.Text.Length > 0 Then
             If filterstring.Length = 0 Then
-                filterstring &= "GMT" & " Like " & "'" & cmbGMT.Text & "*'"
+                filterstring &= "GMT" & " Like " & "'" & FilterText(cmbGMT.Text) & "*'"
             Else
-                filterstring &= " And " & "(GMT Like " & "'" & cmbGMT.Text & "*'" & ")"
+                filterstring &= " And " & "(GMT Like " & "'" & FilterText(cmbGMT.Text) & "*'" & ")"
             End If
         End If
 
         If cmbDaylightSavings.Text.Length > 0 Then
             If filterstring.Length = 0 Then
-                filterstring &= "DST" & " Like " & "'" & cmbDaylightSavings.Text & "*'"
+                filterstring &= "DST" & " Like " & "'" & FilterText(cmbDaylightSavings.Text) & "*'"
             Else
-                filterstring &= " And " & "(DST Like " & "'" & cmbDaylightSavings.Text & "*'" & ")"
+                filterstring &= " And " & "(DST Like " & "'" & FilterText(cmbDaylightSavings.Text) & "*'" & ")"
             End If
         End If
 
@@ -399,6 +402,7 @@ Public Class Form1
         ' The lookups use a new view over the whole table, so distances work for codes hidden by
         ' the current filter.
         Dim dt As DataTable = zipgrid.DataSource
+        If dt Is Nothing Then Exit Sub
 
         'Get index for zipcode using the dataview table find function. 
         'See that each column you use to search against is using an appropriate sort memebr like "ZIPCODE STRING" to handle your finds.
@@ -452,6 +456,7 @@ Public Class Form1
         'This method should be highly optimized and more accurate then my past radius searching technique (full scan through recordset using the haverstine formula in VB coming directly from data list and not the sql table)
 
         Dim dt As DataTable = zipgrid.DataSource
+        If dt Is Nothing Then Exit Sub
 
         Dim filterstring As String = ""
 
@@ -460,7 +465,7 @@ Public Class Form1
         Dim dvwork As DataView = New DataView(dt)
         dvwork.Sort = "ZipCode"
 
-        ' Returns before CDbl, so an empty distance or code never reaches the conversion.
+        ' Returns before the conversion, so an empty distance or code never reaches it.
         If txtDistance.Text = "" Or txtRadiusZIPCode.Text = "" Then
             Exit Sub
         End If
@@ -479,7 +484,12 @@ Public Class Form1
         txtRadiusZIPCode.BackColor = Color.White
         ' Columns from BuildDataTable are untyped strings, so the coordinates need converting
         ' before use.
-        Dim iDistance As Double = CDbl(txtDistance.Text)
+        Dim iDistance As Double
+        If Not Double.TryParse(txtDistance.Text, iDistance) Then
+            txtDistance.BackColor = Color.Yellow
+            Exit Sub
+        End If
+        txtDistance.BackColor = Color.White
         Dim sglLatitude As Double = CDbl(dvwork.Item(iIndex).Row("latitude"))
         Dim sglLongitude As Double = CDbl(dvwork.Item(iIndex).Row("longitude"))
 
@@ -593,7 +603,14 @@ Public Class Form1
                     ' reporting download bytes.
                     ProgressBar1.Minimum = 0
                     ProgressBar1.Value = 0
-                    Dim file_size As Integer = ftp.FileSize("ftp://ftp.zipdata.example/ZIPGOLD.zip")
+                    Dim file_size As Integer
+                    ' An unreachable server or a refused login is reported as a failed download.
+                    Try
+                        file_size = ftp.FileSize("ftp://ftp.zipdata.example/ZIPGOLD.zip")
+                    Catch ex As Exception
+                        ftp_FileDownloadFailed(ex)
+                        Return False
+                    End Try
                     ftp.DownloadFile("ftp://ftp.zipdata.example/ZIPGOLD.zip", "ZIPGOLD.zip")
                 End If
                 ' True is also returned when the user declines the download, so the caller
@@ -731,6 +748,8 @@ Public Class Form1
         cmbDaylightSavings.Text = ""
         cmbGMT.Text = ""
         cmbStateCode.Text = ""
+        ' A field that was already empty raises no TextChanged, so the filter is rerun once here.
+        FilterRecords()
 
         txtZipCode.Focus()
     End Sub
