@@ -105,18 +105,16 @@ Public Class FtpFileDownloader
     ''' <param name="localFileName"></param>
     Public Function DownloadFile(ByVal URL As String, ByVal localFileName As String) As Boolean
 
-        Dim fileURL As String = URL
         Dim fileName As String = System.AppDomain.CurrentDomain.BaseDirectory & localFileName
         Dim buffer(2047) As Byte
         Dim read As Integer
-        Dim size As Integer
         Dim copied As Integer
         Dim request As FtpWebRequest
 
         Try
-            size = CInt(Me.FileSize(fileURL))
+            FileSize(URL)
 
-            request = DirectCast(System.Net.WebRequest.Create(fileURL), FtpWebRequest)
+            request = DirectCast(System.Net.WebRequest.Create(URL), FtpWebRequest)
             request.Credentials = New NetworkCredential(UserName, Password)
             request.Method = WebRequestMethods.Ftp.DownloadFile
 

@@ -328,8 +328,8 @@ Public Class Form1
         txtResults.Text = distance(lat1, long1, lat2, long2)
     End Sub
     Private Sub btnRadiusSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRadiusSearch.Click
-        Dim iDistance As Double
-        Dim iLength As Double
+        Dim dDistance As Double
+        Dim dLength As Double
         Dim dt As DataTable
         dt = zipgrid.DataSource
         If dt Is Nothing Then Exit Sub
@@ -349,7 +349,7 @@ Public Class Form1
             Exit Sub
         End If
 
-        If Not Double.TryParse(txtDistance.Text, iDistance) Then
+        If Not Double.TryParse(txtDistance.Text, dDistance) Then
             txtDistance.BackColor = Color.Yellow
             Exit Sub
         End If
@@ -358,10 +358,10 @@ Public Class Form1
         Dim y1 As Double = myView(myIndex).Row("longitude")   'find long of starting point
         ' The box half-height is in degrees of latitude. For a 10-mile radius, 10 / 69.172 ≈
         ' 0.1446°.
-        Dim xAlpha As Double = iDistance / 69.172             '1 degree of lat~=69.172 mi
+        Dim xAlpha As Double = dDistance / 69.172             '1 degree of lat~=69.172 mi
         ' A degree of longitude shrinks with cos(latitude), so the box widens toward the poles. At
         ' latitude 40°, cos ≈ 0.766, 0.766 × 69.172 ≈ 52.99 mi per degree, and 10 mi ≈ 0.1887°.
-        Dim yAlpha As Double = Math.Abs(iDistance / (Math.Cos(x1 * Math.PI / 180) * 69.172))
+        Dim yAlpha As Double = Math.Abs(dDistance / (Math.Cos(x1 * Math.PI / 180) * 69.172))
         'make search box around starting point
         Dim min1X As Double = (x1 - xAlpha)
         Dim max1X As Double = (x1 + xAlpha)
@@ -375,8 +375,8 @@ Public Class Form1
         ' strFilter is only extended inside the loop and is not assigned to RowFilter until after
         ' it. Changing the filter mid-loop would change the view being enumerated.
         For Each r As DataRowView In dt.DefaultView
-            iLength = distance(x1, y1, r.Row("latitude"), r.Row("longitude"))
-            If iLength > iDistance Then  'get rid of data points slightly out of radius
+            dLength = distance(x1, y1, r.Row("latitude"), r.Row("longitude"))
+            If dLength > dDistance Then  'get rid of data points slightly out of radius
                 ' Each row beyond the radius adds one exclusion clause, so the filter grows with
                 ' the number of box rows outside the circle.
                 strFilter += " AND (zipcode <> '" & r.Row("zipcode") & "')"
@@ -470,10 +470,9 @@ Public Class Form1
                 ' stay between Minimum and Maximum or the assignment throws.
                 ProgressBar1.Minimum = 0
                 ProgressBar1.Value = 0
-                Dim iFileSize As Integer
                 ' An unreachable server or a refused login is reported as a failed download.
                 Try
-                    iFileSize = ftp.FileSize("ftp://ftp.datavendor.example/ZIPGOLD.zip")
+                    ftp.FileSize("ftp://ftp.datavendor.example/ZIPGOLD.zip")
                 Catch ex As Exception
                     ftp_FileDownloadFailed(ex)
                     Return False

@@ -1,6 +1,6 @@
 Namespace WindowsApplication1
 Module functions
-    Const pi = 3.1415926535897931
+    Const pi = Math.PI
 
     ''' <summary>
     ''' Calculate the distance between two points

@@ -98,13 +98,13 @@ Public Class Form1
 
             ' ToTable with distinct = True gives one row per state code, in sort order, to feed
             ' the list.
-            Dim dt1 As DataTable = dv.ToTable(True, "StateCode")
+            Dim dtStateCode As DataTable = dv.ToTable(True, "StateCode")
 
-            Dim ds2 As DataSet = New DataSet
-            ds2.Tables.Add(dt1)
+            Dim dsStateCode As DataSet = New DataSet
+            dsStateCode.Tables.Add(dtStateCode)
 
 
-            cmbStateCode.DataSource = ds2.Tables(0)
+            cmbStateCode.DataSource = dsStateCode.Tables(0)
             cmbStateCode.DisplayMember = "StateCode"
             ' Binding selects the first item, which would filter to that state. Clearing Text
             ' afterwards restores the unfiltered list.
@@ -115,13 +115,13 @@ Public Class Form1
             dv.Sort = "GMT"
 
 
-            Dim dt2 As DataTable = dv.ToTable(True, "GMT")
+            Dim dtGMT As DataTable = dv.ToTable(True, "GMT")
 
 
-            Dim ds3 As DataSet = New DataSet
-            ds3.Tables.Add(dt2)
+            Dim dsGMT As DataSet = New DataSet
+            dsGMT.Tables.Add(dtGMT)
 
-            cmbGMT.DataSource = ds3.Tables(0)
+            cmbGMT.DataSource = dsGMT.Tables(0)
             cmbGMT.DisplayMember = "GMT"
             cmbGMT.Text = ""
 
@@ -150,20 +150,18 @@ Public Class Form1
 
 
         ' First we will get the column name from the file. 
-        Dim tableColumn As DataColumn
         Dim tableRow As DataRow
         Dim columnNames() As String
         Dim i As Integer
         Dim Records As Integer = 0
         Dim iMaxRecords As Integer = 20
-        Dim dir As String = String.Format("{0}", Environment.CurrentDirectory)
         ' The path is relative to the current directory, not the program folder. The reader opens
         ' inside the Try, so a missing file is shown and yields an empty table.
         Dim sr As StreamReader = Nothing
 
 
         Try
-            sr = New StreamReader(dir & "\" & fileFullPath, System.Text.Encoding.UTF8)
+            sr = New StreamReader(Environment.CurrentDirectory & "\" & fileFullPath, System.Text.Encoding.UTF8)
             ' An empty file makes ReadLine return Nothing. The resulting exception is caught below
             ' and yields an empty table.
             columnNames = sr.ReadLine.Split(separator)
@@ -181,7 +179,7 @@ Public Class Form1
                 ' A line with more fields than header columns throws and abandons the whole load.
                 ' A line with fewer leaves the trailing cells DBNull.
                 For i = 0 To columnNames.Length - 1
-                    tableRow(i) = columnNames(i).ToString()
+                    tableRow(i) = columnNames(i)
                 Next i
 
                 dbTable.Rows.Add(tableRow)
@@ -482,28 +480,28 @@ Public Class Form1
         End If
 
         txtRadiusZIPCode.BackColor = Color.White
-        ' Columns from BuildDataTable are untyped strings, so the coordinates need converting
-        ' before use.
-        Dim iDistance As Double
-        If Not Double.TryParse(txtDistance.Text, iDistance) Then
+        Dim dDistance As Double
+        If Not Double.TryParse(txtDistance.Text, dDistance) Then
             txtDistance.BackColor = Color.Yellow
             Exit Sub
         End If
         txtDistance.BackColor = Color.White
-        Dim sglLatitude As Double = CDbl(dvwork.Item(iIndex).Row("latitude"))
-        Dim sglLongitude As Double = CDbl(dvwork.Item(iIndex).Row("longitude"))
+        ' Columns from BuildDataTable are untyped strings, so the coordinates need converting
+        ' before use.
+        Dim dLatitude As Double = CDbl(dvwork.Item(iIndex).Row("latitude"))
+        Dim dLongitude As Double = CDbl(dvwork.Item(iIndex).Row("longitude"))
 
         ' A degree of latitude is taken as 69.172 miles. A degree of longitude shrinks by
         ' cos(latitude). For a 10 mile search at latitude 40, that gives ±0.1446° of latitude and
         ' 10 / (69.172 × 0.766) ≈ ±0.1887° of longitude.
-        Dim zc_Miles As Double = iDistance / 69.172
+        Dim zc_Miles As Double = dDistance / 69.172
         ' Abs keeps the half-width non-negative. Near the poles the cosine nears zero and the box
         ' widens sharply.
-        Dim zc_MilesLong As Double = Math.Abs(iDistance / (Math.Cos(sglLatitude * Math.PI / 180) * 69.172))
-        Dim zc_LatitudeMinimum As Double = sglLatitude - zc_Miles
-        Dim zc_LatitudeMaximum As Double = sglLatitude + zc_Miles
-        Dim zc_LongitudeMinimum As Double = sglLongitude - zc_MilesLong
-        Dim zc_LongitudeMaximum As Double = sglLongitude + zc_MilesLong
+        Dim zc_MilesLong As Double = Math.Abs(dDistance / (Math.Cos(dLatitude * Math.PI / 180) * 69.172))
+        Dim zc_LatitudeMinimum As Double = dLatitude - zc_Miles
+        Dim zc_LatitudeMaximum As Double = dLatitude + zc_Miles
+        Dim zc_LongitudeMinimum As Double = dLongitude - zc_MilesLong
+        Dim zc_LongitudeMaximum As Double = dLongitude + zc_MilesLong
 
         ' The first pass is a square box around the centre. It still includes corner rows that lie
         ' farther than the radius.
@@ -516,7 +514,7 @@ Public Class Form1
         ' an exclusion clause, so the filter grows by one clause per excluded code. RowFilter is
         ' only reassigned after the loop, so the view being enumerated does not change mid-loop.
         For Each drv As DataRowView In dt.DefaultView
-            If distance(sglLatitude, sglLongitude, drv.Row("latitude"), drv.Row("longitude")) > iDistance Then
+            If distance(dLatitude, dLongitude, drv.Row("latitude"), drv.Row("longitude")) > dDistance Then
                 filterstring += (" AND (zipcode <> '" & drv.Row("zipcode") & "')")
             End If
         Next
@@ -565,7 +563,7 @@ Public Class Form1
 
     Private Sub ftp_AmountDownloadedChanged(ByVal iNewProgress As Long) Handles ftp.AmountDownloadedChanged
         ProgressBar1.Value = iNewProgress
-        tssStatus.Text = "Downloading " & CStr(iNewProgress) & " of " & CStr(ProgressBar1.Maximum) & " bytes"
+        tssStatus.Text = "Downloading " & iNewProgress & " of " & ProgressBar1.Maximum & " bytes"
         ' This lets the form repaint while the handler runs.
         Application.DoEvents()
     End Sub
@@ -603,10 +601,9 @@ Public Class Form1
                     ' reporting download bytes.
                     ProgressBar1.Minimum = 0
                     ProgressBar1.Value = 0
-                    Dim file_size As Integer
                     ' An unreachable server or a refused login is reported as a failed download.
                     Try
-                        file_size = ftp.FileSize("ftp://ftp.zipdata.example/ZIPGOLD.zip")
+                        ftp.FileSize("ftp://ftp.zipdata.example/ZIPGOLD.zip")
                     Catch ex As Exception
                         ftp_FileDownloadFailed(ex)
                         Return False
@@ -652,7 +649,7 @@ Public Class Form1
 
     Private Sub myEx_FileRecordsWritten(ByVal iRecordsRead As Integer) Handles myEx.FileRecordsWritten
         ProgressBar1.Value = iRecordsRead
-        tssStatus.Text = CStr(iRecordsRead) & " of " & ProgressBar1.Maximum & " records written"
+        tssStatus.Text = iRecordsRead & " of " & ProgressBar1.Maximum & " records written"
         ' The UI is pumped only every 100 records, to keep it responsive without slowing the
         ' export.
         If iRecordsRead Mod 100 = 0 Then
@@ -689,23 +686,23 @@ Public Class Form1
 
                     dv.Sort = "StateCode"
 
-                    Dim dt1 As DataTable = dv.ToTable(True, "StateCode")
+                    Dim dtStateCode As DataTable = dv.ToTable(True, "StateCode")
 
-                    Dim ds2 As DataSet = New DataSet
-                    ds2.Tables.Add(dt1)
+                    Dim dsStateCode As DataSet = New DataSet
+                    dsStateCode.Tables.Add(dtStateCode)
 
-                    cmbStateCode.DataSource = ds2.Tables(0)
+                    cmbStateCode.DataSource = dsStateCode.Tables(0)
                     cmbStateCode.DisplayMember = "StateCode"
                     cmbStateCode.Text = ""
 
                     dv.Sort = "GMT"
 
-                    Dim dt2 As DataTable = dv.ToTable(True, "GMT")
+                    Dim dtGMT As DataTable = dv.ToTable(True, "GMT")
 
-                    Dim ds3 As DataSet = New DataSet
-                    ds3.Tables.Add(dt2)
+                    Dim dsGMT As DataSet = New DataSet
+                    dsGMT.Tables.Add(dtGMT)
 
-                    cmbGMT.DataSource = ds3.Tables(0)
+                    cmbGMT.DataSource = dsGMT.Tables(0)
                     cmbGMT.DisplayMember = "GMT"
                     cmbGMT.Text = ""
 
